@@ -20,15 +20,13 @@ Partial Public Class Form1
         Dim fs As Stream
         ' Stays empty when no securities are found, so the text box is then cleared.
         Dim ds As String = ""
-        ' Open the file
-        fs = File.Open("c:\MSCfg.xml", FileMode.Create)
         Dim ab As New SoapFormatter
-        ' If the dialog is cancelled, the stream is closed and no data is read, but
-        ' FileMode.Create has already created or emptied the settings file.
+        ' If the dialog is cancelled, the settings file is left as it was.
         If F.ShowDialog() <> Windows.Forms.DialogResult.OK Then
-            fs.Close()
             Return
         End If
+        ' Open the file
+        fs = File.Open("c:\MSCfg.xml", FileMode.Create)
         ' Add a path to search for Metastock data
         MSec.AddPath(F.SelectedPath)
         ' Serilize the MetaStockSecurity, this saves the path in xml to file
