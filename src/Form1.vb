@@ -48,14 +48,14 @@ Partial Public Class Form1
             ' Use the MSFLInfo to get at the header
 
             TData = String.Format("Name [{0}] Symbol [{1}] Bengin Date[{2}] End Data[{3}]", MS.Info.Name, MS.Info.Symbol, MS.Info.FirstDate.ToShortDateString, MS.Info.LastDate.ToShortDateString)
-            ds = ds & TData & Chr(13) & Chr(10)
+            ds = ds & TData & vbCrLf
 
             ' Now go down the Stockdata collection that holds the Stack data
             For Each St As StockData In MS.Data
                 Tdata2 = String.Format("  {0} {1}", St.ReferenceData.ToShortDateString, St.Close)
                 ' Carriage return plus line feed is used because a multiline TextBox needs that
                 ' pair to start a new line.
-                ds = ds & Tdata2 & Chr(13) & Chr(10)
+                ds = ds & Tdata2 & vbCrLf
 
             Next
 
